@@ -7,7 +7,7 @@ Imports System.Object
 Imports System.String
 Imports Desaware.MachineLicense20
 
-Module DesawareDN  'DesawareDotNet
+Public Module DesawareDN  'DesawareDotNet
     ''' <summary>
     ''' Module-wide, so every part of the program sees the same code-entry control; WithEvents lets
     ''' Handles clauses bind to whichever instance is assigned.
