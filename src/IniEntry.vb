@@ -42,8 +42,9 @@ Public Class IniEntry
         ' plus the terminating null.
         StringLength = 255
         returnstring = Space$(StringLength)
-        ' With vbNullString as the default, a missing key yields a count of 0.
-        i = GetPrivateProfileString(Section, EntryName, vbNullString, returnstring, StringLength, m_IniFile)
+        ' With an empty default, a missing key yields a count of 0. Under Mono a Nothing argument
+        ' throws before the call, so "" stands where Windows would take vbNullString.
+        i = GetPrivateProfileString(Section, EntryName, "", returnstring, StringLength, m_IniFile)
         ' A missing entry and an entry with an empty value both return 0, so both come back as
         ' Nothing.
         If i > 0 Then
