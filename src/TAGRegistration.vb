@@ -215,6 +215,9 @@ Public Class TAGRegistration
                 Loop
 
             End With
+            ' Closing a dialog shown with ShowDialog doesn't dispose it, and under Mono its
+            ' undisposed message boxes crash the program at exit.
+            TAGRegisterScreen.Dispose()
 
         End If
 
