@@ -20,6 +20,8 @@ Module Program
             wait.AEPName = app.Name
             wait.Total = Records
             wait.Show()
+            ' Paints the whole screen once; the loop below holds the UI thread.
+            System.Windows.Forms.Application.DoEvents()
             For record As Integer = 1 To Records
                 wait.Current = record
                 Threading.Thread.Sleep(300)
