@@ -1,4 +1,3 @@
-Imports System.Collections.Specialized
 Imports Desaware.MachineLicense20
 
 Public Class RegisterScreenTests

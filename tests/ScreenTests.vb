@@ -1,6 +1,3 @@
-Imports System.Collections.Specialized
-Imports Desaware.MachineLicense20
-
 Public Class ScreenTests
     Private Shared ReadOnly NL As String = Environment.NewLine
 
