@@ -85,6 +85,9 @@ Public Class IniEntry
         Dim i As Long
 
         WriteIniFile = 1
+        ' Under Mono a Nothing argument throws after the call, so a Nothing value is written as
+        ' empty; ReadIniFile gives Nothing for an empty key as for a deleted one.
+        If EntryValue Is Nothing Then EntryValue = ""
         i = WritePrivateProfileString(Section, EntryName, EntryValue, m_IniFile)
         If i = 0 Then
             MsgBox(GetLastError() & " : Unable to Write entry for " & m_IniFile & _

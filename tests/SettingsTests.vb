@@ -40,9 +40,10 @@ Public Class SettingsTests
         Assert.Equal("www.acme.example", named.Website)
         Assert.Null(named.Phone)
 
-        Assert.Equal(0L, defaults.Save("Copy"))
+        Assert.Equal(0L, named.Save("Copy"))
         Dim section = IO.File.ReadAllLines(ini.IniFile).SkipWhile(Function(l) l <> "[Source:Copy]").Skip(1).TakeWhile(Function(l) Not l.StartsWith("["))
         Assert.Equal(9, section.Count())
-        Assert.Equal("555-555-0100", ini.ReadIniFile("Source:Copy", "Phone"))
+        Assert.Equal("Acme Ltd", ini.ReadIniFile("Source:Copy", "Company"))
+        Assert.Null(ini.ReadIniFile("Source:Copy", "Phone"))
     End Sub
 End Class
