@@ -1,17 +1,17 @@
 ' The add-on's part at start-up: checks the licence through WELBENEX, then processes a few
 ' records on the please-wait screen.
-Imports WELBENEX
-
 Module Program
     Sub Main()
         Dim source As New AppSource("WELBENEX")
-        Dim app As New AEPApp With {
-            .Name = "WELBENEX",
-            .Version = "1.0",
-            .VendorName = source.Company,
-            .VendorEmail = source.EmailAddress,
-            .VendorPhone = source.Phone,
-            .VendorWebsite = source.Website}
+        Dim app As New AEPApp
+        With app
+            .Name = "WELBENEX"
+            .Version = "1.0"
+            .VendorName = source.Company
+            .VendorEmail = source.EmailAddress
+            .VendorPhone = source.Phone
+            .VendorWebsite = source.Website
+        End With
 
         If Not New TAGRegistration(app).IsOKToRun() Then Return
 
