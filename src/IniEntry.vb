@@ -22,7 +22,7 @@ Public Class IniEntry
         End Set
     End Property
 
-    Public Declare Function GetLastError Lib "kernel32" () As Long
+    Public Declare Function GetLastError Lib "kernel32" () As Integer
     Public Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" _
                             (ByVal lpApplicationName As String, ByVal lpKeyName As String, _
                              ByVal lpDefault As String, ByVal lpReturnedString As String, _
@@ -90,7 +90,10 @@ Public Class IniEntry
         If EntryValue Is Nothing Then EntryValue = ""
         i = WritePrivateProfileString(Section, EntryName, EntryValue, m_IniFile)
         If i = 0 Then
-            MsgBox(GetLastError() & " : Unable to Write entry for " & m_IniFile & _
+            ' The Declare keeps the write's own last error; a later GetLastError call could see
+            ' one that the marshaller set in between.
+            MsgBox(System.Runtime.InteropServices.Marshal.GetLastWin32Error() & _
+                   " : Unable to Write entry for " & m_IniFile & _
                    "[" & Section & "]:" & EntryName & "=" & EntryValue)
         Else
             WriteIniFile = 0

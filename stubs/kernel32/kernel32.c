@@ -7,7 +7,8 @@
  * As on Windows: '\' is a path separator, section and key names match case-insensitively, a
  * missing key copies the default and returns its length, a write creates the file, the section
  * and the key or replaces the value, and a write that fails returns 0 with GetLastError giving
- * the error code.
+ * the error code. Mono keeps errno as the last error of a Declare'd call, so the code goes there
+ * too, for Marshal.GetLastWin32Error.
  */
 #include <ctype.h>
 #include <errno.h>
@@ -22,10 +23,10 @@
 #define ERROR_NOT_ENOUGH_MEMORY 8
 #define ERROR_WRITE_FAULT 29
 
-static long last_error;
+static int last_error;
 
-/* The caller declares the result As Long, 64 bits wide. */
-long GetLastError(void)
+/* A DWORD, 32 bits wide; the caller declares the result As Integer. */
+int GetLastError(void)
 {
     return last_error;
 }
@@ -38,6 +39,7 @@ static void set_error_from_errno(void)
     case ENOMEM: last_error = ERROR_NOT_ENOUGH_MEMORY; break;
     default: last_error = ERROR_WRITE_FAULT; break;
     }
+    errno = last_error;
 }
 
 /* Returns a copy of the path with every '\' turned into '/'. */
