@@ -411,22 +411,22 @@ Public Class AppSource
         Environment.SpecialFolder.ApplicationData) _
         & "\VALNETIA\VALNETIA.ini"
 
-        Dim sCompany As String
+        Dim sSection As String
 
         ' The appName section names which source section to use. Its value is appended to the
         ' "Source:" prefix, so a value of Main selects the section "Source:Main".
-        sCompany = "Source:" & _
+        sSection = "Source:" & _
         ThisINIEntry.ReadIniFile(appName, "Source")
 
         ' Trim makes an empty or whitespace-only source value fall back to the "Source:VALNETIA"
         ' section.
-        If sCompany.Trim = "Source:" Then sCompany = _
+        If sSection.Trim = "Source:" Then sSection = _
             "Source:" & "VALNETIA"
 
         ' The section name keeps its "Source:" prefix here, so every read below uses the full
         ' name.
         m_Company = _
-        ThisINIEntry.ReadIniFile(sCompany, "Company")
+        ThisINIEntry.ReadIniFile(sSection, "Company")
 
         ' An empty Company is taken to mean the section holds no details. Built-in defaults are
         ' filled in instead and saved under "Source:VALNETIA", whichever section was looked up, so
@@ -447,21 +447,21 @@ Public Class AppSource
             ' Each field is read from the same section the Company value came from. The key names
             ' must match those Save writes, including the "WebSite" spelling.
             m_Name = _
-                ThisINIEntry.ReadIniFile(sCompany, "Name")
+                ThisINIEntry.ReadIniFile(sSection, "Name")
             m_Address1 = _
-                ThisINIEntry.ReadIniFile(sCompany, "Address1")
+                ThisINIEntry.ReadIniFile(sSection, "Address1")
             m_Address2 = _
-                ThisINIEntry.ReadIniFile(sCompany, "Address2")
+                ThisINIEntry.ReadIniFile(sSection, "Address2")
             m_CityStateZip = _
-                ThisINIEntry.ReadIniFile(sCompany, "CityStateZip")
+                ThisINIEntry.ReadIniFile(sSection, "CityStateZip")
             m_Phone = _
-                ThisINIEntry.ReadIniFile(sCompany, "Phone")
+                ThisINIEntry.ReadIniFile(sSection, "Phone")
             m_EmailAddress = _
-                ThisINIEntry.ReadIniFile(sCompany, "EmailAddress")
+                ThisINIEntry.ReadIniFile(sSection, "EmailAddress")
             m_Website = _
-                ThisINIEntry.ReadIniFile(sCompany, "WebSite")
+                ThisINIEntry.ReadIniFile(sSection, "WebSite")
             m_Fax = _
-             ThisINIEntry.ReadIniFile(sCompany, "Fax")
+             ThisINIEntry.ReadIniFile(sSection, "Fax")
         End If
 
     End Sub
@@ -473,46 +473,46 @@ Public Class AppSource
     ''' </summary>
     Public Function Save(ByVal Source As String) As Long
 
-        Dim sCompany As String = "Source:" & Source
+        Dim sSection As String = "Source:" & Source
         Dim lRC As Long
 
         'save the data
         lRC = _
-            ThisINIEntry.WriteIniFile(sCompany, _
+            ThisINIEntry.WriteIniFile(sSection, _
                 "Name", m_Name)
 
         ' Adding each result means the total depends on every write; if all nine return the same
         ' value v, the sum is 9v.
         lRC = lRC + _
-            ThisINIEntry.WriteIniFile(sCompany, _
+            ThisINIEntry.WriteIniFile(sSection, _
                 "Company", m_Company)
 
         lRC = lRC + _
-            ThisINIEntry.WriteIniFile(sCompany, _
+            ThisINIEntry.WriteIniFile(sSection, _
                 "Address1", m_Address1)
 
         lRC = lRC + _
-            ThisINIEntry.WriteIniFile(sCompany, _
+            ThisINIEntry.WriteIniFile(sSection, _
                 "Address2", m_Address2)
 
         lRC = lRC + _
-            ThisINIEntry.WriteIniFile(sCompany, _
+            ThisINIEntry.WriteIniFile(sSection, _
                 "CityStateZip", m_CityStateZip)
 
         lRC = lRC + _
-            ThisINIEntry.WriteIniFile(sCompany, _
+            ThisINIEntry.WriteIniFile(sSection, _
                 "Phone", m_Phone)
 
         lRC = lRC + _
-            ThisINIEntry.WriteIniFile(sCompany, _
+            ThisINIEntry.WriteIniFile(sSection, _
                 "EmailAddress", m_EmailAddress)
 
         lRC = lRC + _
-            ThisINIEntry.WriteIniFile(sCompany, _
+            ThisINIEntry.WriteIniFile(sSection, _
                 "WebSite", m_Website)
 
         lRC = lRC + _
-            ThisINIEntry.WriteIniFile(sCompany, _
+            ThisINIEntry.WriteIniFile(sSection, _
                 "Fax", m_Fax)
 
         Return lRC
