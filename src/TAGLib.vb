@@ -442,7 +442,7 @@ Public Class AppSource
             m_Website = "www.valnetia.example"
             m_Fax = "555-555-0199"
             ' Save adds the "Source:" prefix itself, so only the bare name is passed.
-            Dim lRC As Long = Save("VALNETIA")
+            Save("VALNETIA")
         Else
             ' Each field is read from the same section the Company value came from. The key names
             ' must match those Save writes, including the "WebSite" spelling.

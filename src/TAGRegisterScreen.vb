@@ -298,7 +298,7 @@ Public Class TAGRegisterScreen
     Private Sub codeEntryControl_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles codeEntryControl.Leave
         'The user may try to register / install (or they may cancel).  Either way,
         'we need to handle the exiting of the form... 
-        Dim pass As Boolean = ValidData()
+        ValidData()
     End Sub
 
     ''' <summary>
@@ -316,7 +316,6 @@ Public Class TAGRegisterScreen
         Dim CustomData As StringDictionary = New StringDictionary
         Dim RegistrationFields As System.Collections.DictionaryEntry
         Dim LicenseError As Exception
-        Dim pass As Boolean
 
         ' Clearing the flag lets the same form instance be loaded again without it reporting the
         ' previous run as finished.
@@ -368,7 +367,7 @@ Public Class TAGRegisterScreen
                 End Select
             Next
             'Run through the data - if the license has data, then enable the Register button
-            pass = ValidData()
+            ValidData()
         End If
 
         ' Set last so that the TextChanged events raised by the prefill above do not mark the data
@@ -404,8 +403,7 @@ Public Class TAGRegisterScreen
     ''' loses focus after validation.
     ''' </summary>
     Private Sub txtField_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtFirstName.Validated, txtLastName.Validated, txtEmail.Validated, txtPhone.Validated
-        Dim pass As Boolean
-        pass = ValidData()
+        ValidData()
     End Sub
 
     'Ensure that the user has filled in all the required data to enable them to 

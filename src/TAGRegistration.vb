@@ -66,7 +66,6 @@ Public Class TAGRegistration
         Dim Msg As String
 
         ' debug
-        Dim Longdummy As Long
         Dim IniData As New IniEntry
         ' Raised as the checks progress and written to the ini file at the end, to show where
         ' the last run stopped.
@@ -270,7 +269,7 @@ Public Class TAGRegistration
 
         End If
 
-        Longdummy = IniData.WriteIniFile(MyAEPApp.Name, "OKToRunStage", OkToRunStage.ToString)
+        IniData.WriteIniFile(MyAEPApp.Name, "OKToRunStage", OkToRunStage.ToString)
 
         Return MyAEPApp.IsOKToRun
 
